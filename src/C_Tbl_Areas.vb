@@ -93,6 +93,7 @@ Public Class C_Tbl_Areas
 
                 Return str_Mensaje_Retorno
             Catch ex As Exception
+                SQL_Connection.Close()
                 str_mensaje = ex.Message
                 ' The exception text is returned in place of the ID, through the same String
                 ' result.
@@ -196,9 +197,9 @@ Public Class C_Tbl_Areas
                 End If
             End If
             If pID_Areas <> "T" Then
-                ' For "12.5" IndexOf returns 2, so the decimal message is added. The dot must come
-                ' after the first character to be counted.
-                If pID_Areas.IndexOf(".", 0) > 0 Then
+                ' For "12.5" IndexOf returns 2 and for ".5" it returns 0, so both add the decimal
+                ' message.
+                If pID_Areas.IndexOf(".", 0) >= 0 Then
                     str_Mensaje_Retorno = str_Mensaje_Retorno & "El campo: pID_Areas, no se aceptan valores decimales. <br>"
                 End If
             End If
@@ -224,7 +225,7 @@ Public Class C_Tbl_Areas
                 End If
             End If
             If pCve_Area <> "T" Then
-                If pCve_Area.IndexOf(".", 0) > 0 Then
+                If pCve_Area.IndexOf(".", 0) >= 0 Then
                     str_Mensaje_Retorno = str_Mensaje_Retorno & "El campo: pCve_Area, no se aceptan valores decimales. <br>"
                 End If
             End If
@@ -267,7 +268,7 @@ Public Class C_Tbl_Areas
                 End If
             End If
             If pStatus <> "T" Then
-                If pStatus.IndexOf(".", 0) > 0 Then
+                If pStatus.IndexOf(".", 0) >= 0 Then
                     str_Mensaje_Retorno = str_Mensaje_Retorno & "El campo: pStatus, no se aceptan valores decimales. <br>"
                 End If
             End If
@@ -309,7 +310,7 @@ Public Class C_Tbl_Areas
                 End If
             End If
             If pCve_Area <> "T" Then
-                If pCve_Area.IndexOf(".", 0) > 0 Then
+                If pCve_Area.IndexOf(".", 0) >= 0 Then
                     str_Mensaje_Retorno = str_Mensaje_Retorno & "El campo: pCve_Area, no se aceptan valores decimales. <br>"
                 End If
             End If
@@ -389,7 +390,7 @@ Public Class C_Tbl_Areas
                 End If
             End If
             If pID_Areas <> "T" Then
-                If pID_Areas.IndexOf(".", 0) > 0 Then
+                If pID_Areas.IndexOf(".", 0) >= 0 Then
                     str_Mensaje_Retorno = str_Mensaje_Retorno & "El campo: pID_Areas, no se aceptan valores decimales. <br>"
                 End If
             End If
@@ -415,7 +416,7 @@ Public Class C_Tbl_Areas
                 End If
             End If
             If pCve_Area <> "T" Then
-                If pCve_Area.IndexOf(".", 0) > 0 Then
+                If pCve_Area.IndexOf(".", 0) >= 0 Then
                     str_Mensaje_Retorno = str_Mensaje_Retorno & "El campo: pCve_Area, no se aceptan valores decimales. <br>"
                 End If
             End If
@@ -457,7 +458,7 @@ Public Class C_Tbl_Areas
                 End If
             End If
             If pStatus <> "T" Then
-                If pStatus.IndexOf(".", 0) > 0 Then
+                If pStatus.IndexOf(".", 0) >= 0 Then
                     str_Mensaje_Retorno = str_Mensaje_Retorno & "El campo: pStatus, no se aceptan valores decimales. <br>"
                 End If
             End If
@@ -498,7 +499,7 @@ Public Class C_Tbl_Areas
                 End If
             End If
             If pID_Areas <> "T" Then
-                If pID_Areas.IndexOf(".", 0) > 0 Then
+                If pID_Areas.IndexOf(".", 0) >= 0 Then
                     str_Mensaje_Retorno = str_Mensaje_Retorno & "El campo: pID_Areas, no se aceptan valores decimales. <br>"
                 End If
             End If
@@ -547,7 +548,7 @@ Public Class C_Tbl_Areas
                 End If
             End If
             If pStatus <> "T" Then
-                If pStatus.IndexOf(".", 0) > 0 Then
+                If pStatus.IndexOf(".", 0) >= 0 Then
                     str_Mensaje_Retorno = str_Mensaje_Retorno & "El campo: pStatus, no se aceptan valores decimales. <br>"
                 End If
             End If

@@ -65,6 +65,7 @@ Public Class C_Tbl_DetalleAreas
                 ID_DetalleAreas = Convert.ToString(objCmd.Parameters("@POU_ID_DetalleAreas").Value)
                 Return ID_DetalleAreas
             Catch ex As Exception
+                objConn.Close()
                 str_mensaje = ex.Message
                 Return str_mensaje
             End Try
@@ -130,7 +131,7 @@ Public Class C_Tbl_DetalleAreas
                 End If
             End If
             If pID_DetalleAreas <> "T" Then
-                If Not pID_DetalleAreas.IndexOf(".", 0) <= 0 Then
+                If Not pID_DetalleAreas.IndexOf(".", 0) < 0 Then
                     str_mensaje_error = str_mensaje_error + "El campo: pID_DetalleAreas, no se aceptan valores decimales. <br>"
                 End If
             End If
@@ -155,13 +156,18 @@ Public Class C_Tbl_DetalleAreas
                 End If
             End If
             If pID_Areas <> "T" Then
-                If Not pID_Areas.IndexOf(".", 0) <= 0 Then
+                If Not pID_Areas.IndexOf(".", 0) < 0 Then
                     str_mensaje_error = str_mensaje_error + "El campo: pID_Areas, no se aceptan valores decimales. <br>"
                 End If
             End If
             If pCve_DetalleArea <> "T" Then
                 If pCve_DetalleArea = "" Or pCve_DetalleArea = " " Then
                     str_mensaje_error = str_mensaje_error + "El campo: pCve_DetalleArea, no acepta valor blanco o espacio. <br>"
+                End If
+            End If
+            If pCve_DetalleArea <> "T" Then
+                If Not IsNumeric(pCve_DetalleArea) Then
+                    str_mensaje_error = str_mensaje_error + "El campo: pCve_DetalleArea, solo se aceptan valores númericos. <br>"
                 End If
             End If
             If pCve_DetalleArea <> "T" Then
@@ -175,7 +181,7 @@ Public Class C_Tbl_DetalleAreas
                 End If
             End If
             If pCve_DetalleArea <> "T" Then
-                If Not pCve_DetalleArea.IndexOf(".", 0) <= 0 Then
+                If Not pCve_DetalleArea.IndexOf(".", 0) < 0 Then
                     str_mensaje_error = str_mensaje_error + "El campo: pCve_DetalleArea, no se aceptan valores decimales. <br>"
                 End If
             End If
@@ -215,7 +221,7 @@ Public Class C_Tbl_DetalleAreas
                 End If
             End If
             If pStatus <> "T" Then
-                If Not pStatus.IndexOf(".", 0) <= 0 Then
+                If Not pStatus.IndexOf(".", 0) < 0 Then
                     str_mensaje_error = str_mensaje_error + "El campo: pStatus, no se aceptan valores decimales. <br>"
                 End If
             End If
@@ -249,13 +255,18 @@ Public Class C_Tbl_DetalleAreas
                 End If
             End If
             If pID_Areas <> "T" Then
-                If Not pID_Areas.IndexOf(".", 0) <= 0 Then
+                If Not pID_Areas.IndexOf(".", 0) < 0 Then
                     str_mensaje_error = str_mensaje_error + "El campo: pID_Areas, no se aceptan valores decimales. <br>"
                 End If
             End If
             If pCve_DetalleArea <> "T" Then
                 If pCve_DetalleArea = "" Or pCve_DetalleArea = " " Then
                     str_mensaje_error = str_mensaje_error + "El campo: pCve_DetalleArea, no acepta valor blanco o espacio. <br>"
+                End If
+            End If
+            If pCve_DetalleArea <> "T" Then
+                If Not IsNumeric(pCve_DetalleArea) Then
+                    str_mensaje_error = str_mensaje_error + "El campo: pCve_DetalleArea, solo se aceptan valores númericos. <br>"
                 End If
             End If
             If pCve_DetalleArea <> "T" Then
@@ -269,7 +280,7 @@ Public Class C_Tbl_DetalleAreas
                 End If
             End If
             If pCve_DetalleArea <> "T" Then
-                If Not pCve_DetalleArea.IndexOf(".", 0) <= 0 Then
+                If Not pCve_DetalleArea.IndexOf(".", 0) < 0 Then
                     str_mensaje_error = str_mensaje_error + "El campo: pCve_DetalleArea, no se aceptan valores decimales. <br>"
                 End If
             End If
@@ -338,7 +349,7 @@ Public Class C_Tbl_DetalleAreas
                 End If
             End If
             If pID_DetalleAreas <> "T" Then
-                If Not pID_DetalleAreas.IndexOf(".", 0) <= 0 Then
+                If Not pID_DetalleAreas.IndexOf(".", 0) < 0 Then
                     str_mensaje_error = str_mensaje_error + "El campo: pID_DetalleAreas, no se aceptan valores decimales. <br>"
                 End If
             End If
@@ -363,13 +374,18 @@ Public Class C_Tbl_DetalleAreas
                 End If
             End If
             If pID_Areas <> "T" Then
-                If Not pID_Areas.IndexOf(".", 0) <= 0 Then
+                If Not pID_Areas.IndexOf(".", 0) < 0 Then
                     str_mensaje_error = str_mensaje_error + "El campo: pID_Areas, no se aceptan valores decimales. <br>"
                 End If
             End If
             If pCve_DetalleArea <> "T" Then
                 If pCve_DetalleArea = "" Or pCve_DetalleArea = " " Then
                     str_mensaje_error = str_mensaje_error + "El campo: pCve_DetalleArea, no acepta valor blanco o espacio. <br>"
+                End If
+            End If
+            If pCve_DetalleArea <> "T" Then
+                If Not IsNumeric(pCve_DetalleArea) Then
+                    str_mensaje_error = str_mensaje_error + "El campo: pCve_DetalleArea, solo se aceptan valores númericos. <br>"
                 End If
             End If
             If pCve_DetalleArea <> "T" Then
@@ -383,7 +399,7 @@ Public Class C_Tbl_DetalleAreas
                 End If
             End If
             If pCve_DetalleArea <> "T" Then
-                If Not pCve_DetalleArea.IndexOf(".", 0) <= 0 Then
+                If Not pCve_DetalleArea.IndexOf(".", 0) < 0 Then
                     str_mensaje_error = str_mensaje_error + "El campo: pCve_DetalleArea, no se aceptan valores decimales. <br>"
                 End If
             End If
@@ -423,7 +439,7 @@ Public Class C_Tbl_DetalleAreas
                 End If
             End If
             If pStatus <> "T" Then
-                If Not pStatus.IndexOf(".", 0) <= 0 Then
+                If Not pStatus.IndexOf(".", 0) < 0 Then
                     str_mensaje_error = str_mensaje_error + "El campo: pStatus, no se aceptan valores decimales. <br>"
                 End If
             End If
@@ -457,7 +473,7 @@ Public Class C_Tbl_DetalleAreas
                 End If
             End If
             If pID_DetalleAreas <> "T" Then
-                If Not pID_DetalleAreas.IndexOf(".", 0) <= 0 Then
+                If Not pID_DetalleAreas.IndexOf(".", 0) < 0 Then
                     str_mensaje_error = str_mensaje_error + "El campo: pID_DetalleAreas, no se aceptan valores decimales. <br>"
                 End If
             End If
@@ -502,7 +518,7 @@ Public Class C_Tbl_DetalleAreas
                 End If
             End If
             If pStatus <> "T" Then
-                If Not pStatus.IndexOf(".", 0) <= 0 Then
+                If Not pStatus.IndexOf(".", 0) < 0 Then
                     str_mensaje_error = str_mensaje_error + "El campo: pStatus, no se aceptan valores decimales. <br>"
                 End If
             End If

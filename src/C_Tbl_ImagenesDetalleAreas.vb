@@ -29,10 +29,10 @@ Public Class C_Tbl_ImagenesDetalleAreas
     Public Function F_SET_INSERT_Tbl_ImagenesDetalleAreas(ByVal pID_DetalleAreas As String, ByVal pFDA_URLImagen As String, ByVal pUsuario As String, ByVal str_NombreDataBase As String) As String
         Dim myResultSet As New DataSet
         Dim Str_MensajeError As String = Validar_Datos_Insert_Tbl_ImagenesDetalleAreas(pID_DetalleAreas, pFDA_URLImagen, pUsuario)
+        Dim Cnx_Sucursales As SqlConnection = New SqlConnection
         If Str_MensajeError = "" Then
             Try
                 Dim MyResultado_Scalar As String
-                Dim Cnx_Sucursales As SqlConnection = New SqlConnection
                 Dim Cmd_Sucursales As SqlCommand = New SqlCommand
                 Dim prm_Parametro As SqlParameter = New SqlParameter
                 Dim Str_Conexion As String
@@ -69,6 +69,7 @@ Public Class C_Tbl_ImagenesDetalleAreas
 
                 Return MyResultado_Scalar
             Catch ex As Exception
+                Cnx_Sucursales.Close()
                 str_mensaje = ex.Message
                 Return str_mensaje
             End Try
@@ -150,7 +151,7 @@ Public Class C_Tbl_ImagenesDetalleAreas
                     End If
                 End If
                 If pID_ImagenesDetalleAreas <> "T" Then
-                    If pID_ImagenesDetalleAreas.IndexOf(".", 0) > 0 Then
+                    If pID_ImagenesDetalleAreas.IndexOf(".", 0) >= 0 Then
                         Str_Mensaje &= "El campo: pID_ImagenesDetalleAreas, no se aceptan valores decimales. <br>"
                     End If
                 End If
@@ -177,7 +178,7 @@ Public Class C_Tbl_ImagenesDetalleAreas
                     End If
                 End If
                 If pID_DetalleAreas <> "T" Then
-                    If pID_DetalleAreas.IndexOf(".", 0) > 0 Then
+                    If pID_DetalleAreas.IndexOf(".", 0) >= 0 Then
                         Str_Mensaje &= "El campo: pID_DetalleAreas, no se aceptan valores decimales. <br>"
                     End If
                 End If
@@ -221,7 +222,7 @@ Public Class C_Tbl_ImagenesDetalleAreas
                     End If
                 End If
                 If pStatus <> "T" Then
-                    If pStatus.IndexOf(".", 0) > 0 Then
+                    If pStatus.IndexOf(".", 0) >= 0 Then
                         Str_Mensaje &= "El campo: pStatus, no se aceptan valores decimales. <br>"
                     End If
                 End If
@@ -259,7 +260,7 @@ Public Class C_Tbl_ImagenesDetalleAreas
                     End If
                 End If
                 If pID_DetalleAreas <> "T" Then
-                    If pID_DetalleAreas.IndexOf(".", 0) > 0 Then
+                    If pID_DetalleAreas.IndexOf(".", 0) >= 0 Then
                         Str_Mensaje &= "El campo: pID_DetalleAreas, no se aceptan valores decimales. <br>"
                     End If
                 End If
@@ -336,7 +337,7 @@ Public Class C_Tbl_ImagenesDetalleAreas
                     End If
                 End If
                 If pID_ImagenesDetalleAreas <> "T" Then
-                    If pID_ImagenesDetalleAreas.IndexOf(".", 0) > 0 Then
+                    If pID_ImagenesDetalleAreas.IndexOf(".", 0) >= 0 Then
                         Str_Mensaje &= "El campo: pID_ImagenesDetalleAreas, no se aceptan valores decimales. <br>"
                     End If
                 End If
@@ -363,7 +364,7 @@ Public Class C_Tbl_ImagenesDetalleAreas
                     End If
                 End If
                 If pID_DetalleAreas <> "T" Then
-                    If pID_DetalleAreas.IndexOf(".", 0) > 0 Then
+                    If pID_DetalleAreas.IndexOf(".", 0) >= 0 Then
                         Str_Mensaje &= "El campo: pID_DetalleAreas, no se aceptan valores decimales. <br>"
                     End If
                 End If
@@ -407,7 +408,7 @@ Public Class C_Tbl_ImagenesDetalleAreas
                     End If
                 End If
                 If pStatus <> "T" Then
-                    If pStatus.IndexOf(".", 0) > 0 Then
+                    If pStatus.IndexOf(".", 0) >= 0 Then
                         Str_Mensaje &= "El campo: pStatus, no se aceptan valores decimales. <br>"
                     End If
                 End If
@@ -445,7 +446,7 @@ Public Class C_Tbl_ImagenesDetalleAreas
                     End If
                 End If
                 If pID_ImagenesDetalleAreas <> "T" Then
-                    If pID_ImagenesDetalleAreas.IndexOf(".", 0) > 0 Then
+                    If pID_ImagenesDetalleAreas.IndexOf(".", 0) >= 0 Then
                         Str_Mensaje &= "El campo: pID_ImagenesDetalleAreas, no se aceptan valores decimales. <br>"
                     End If
                 End If
@@ -494,7 +495,7 @@ Public Class C_Tbl_ImagenesDetalleAreas
                     End If
                 End If
                 If pStatus <> "T" Then
-                    If pStatus.IndexOf(".", 0) > 0 Then
+                    If pStatus.IndexOf(".", 0) >= 0 Then
                         Str_Mensaje &= "El campo: pStatus, no se aceptan valores decimales. <br>"
                     End If
                 End If

@@ -93,6 +93,7 @@ Public Class C_Tbl_ImagenesHome
 
                 Return y_ID_ImagenesHome
             Catch ex As Exception
+                MyConnection.Close()
                 str_mensaje = ex.Message
                 Return str_mensaje
             End Try
@@ -192,7 +193,7 @@ Public Class C_Tbl_ImagenesHome
             End If
 
             If pID_ImagenesHome <> "T" Then
-                If pID_ImagenesHome.IndexOf(".", 0) > 0 Then
+                If pID_ImagenesHome.IndexOf(".", 0) >= 0 Then
                     str_mensaje = str_mensaje & "El campo: pID_ImagenesHome, no se aceptan valores decimales. <br>"
                 End If
             End If
@@ -238,7 +239,7 @@ Public Class C_Tbl_ImagenesHome
             End If
 
             If pStatus <> "T" Then
-                If pStatus.IndexOf(".", 0) > 0 Then
+                If pStatus.IndexOf(".", 0) >= 0 Then
                     str_mensaje = str_mensaje & "El campo: pStatus, no se aceptan valores decimales. <br>"
                 End If
             End If
@@ -339,7 +340,7 @@ Public Class C_Tbl_ImagenesHome
             End If
 
             If pID_ImagenesHome <> "T" Then
-                If pID_ImagenesHome.IndexOf(".", 0) > 0 Then
+                If pID_ImagenesHome.IndexOf(".", 0) >= 0 Then
                     str_mensaje = str_mensaje & "El campo: pID_ImagenesHome, no se aceptan valores decimales. <br>"
                 End If
             End If
@@ -387,7 +388,7 @@ Public Class C_Tbl_ImagenesHome
             End If
 
             If pStatus <> "T" Then
-                If pStatus.IndexOf(".", 0) > 0 Then
+                If pStatus.IndexOf(".", 0) >= 0 Then
                     str_mensaje = str_mensaje & "El campo: pStatus, no se aceptan valores decimales. <br>"
                 End If
             End If
@@ -431,7 +432,7 @@ Public Class C_Tbl_ImagenesHome
             End If
 
             If pID_ImagenesHome <> "T" Then
-                If pID_ImagenesHome.IndexOf(".", 0) > 0 Then
+                If pID_ImagenesHome.IndexOf(".", 0) >= 0 Then
                     str_mensaje = str_mensaje & "El campo: pID_ImagenesHome, no se aceptan valores decimales. <br>"
                 End If
             End If
@@ -485,7 +486,7 @@ Public Class C_Tbl_ImagenesHome
             End If
 
             If pStatus <> "T" Then
-                If pStatus.IndexOf(".", 0) > 0 Then
+                If pStatus.IndexOf(".", 0) >= 0 Then
                     str_mensaje = str_mensaje & "El campo: pStatus, no se aceptan valores decimales. <br>"
                 End If
             End If

@@ -114,7 +114,7 @@ Public Class C_Tbl_InfoDetalleAreas
             End If
             If pID_InfoDetalleAreas <> "T" Then
                 ' For "12.5" the dot is at index 2, so the decimal message is added.
-                If pID_InfoDetalleAreas.IndexOf(".", 0) > 0 Then
+                If pID_InfoDetalleAreas.IndexOf(".", 0) >= 0 Then
                     str_mensaje += "El campo: pID_InfoDetalleAreas, no se aceptan valores decimales. <br>"
                 End If
             End If
@@ -141,7 +141,7 @@ Public Class C_Tbl_InfoDetalleAreas
                 End If
             End If
             If pID_DetalleAreas <> "T" Then
-                If pID_DetalleAreas.IndexOf(".", 0) > 0 Then
+                If pID_DetalleAreas.IndexOf(".", 0) >= 0 Then
                     str_mensaje += "El campo: pID_DetalleAreas, no se aceptan valores decimales. <br>"
                 End If
             End If
@@ -205,7 +205,7 @@ Public Class C_Tbl_InfoDetalleAreas
                 End If
             End If
             If pID_FichaHistorica <> "T" Then
-                If pID_FichaHistorica.IndexOf(".", 0) > 0 Then
+                If pID_FichaHistorica.IndexOf(".", 0) >= 0 Then
                     str_mensaje += "El campo: pID_FichaHistorica, no se aceptan valores decimales. <br>"
                 End If
             End If
@@ -233,7 +233,7 @@ Public Class C_Tbl_InfoDetalleAreas
                 End If
             End If
             If pStatus <> "T" Then
-                If pStatus.IndexOf(".", 0) > 0 Then
+                If pStatus.IndexOf(".", 0) >= 0 Then
                     str_mensaje += "El campo: pStatus, no se aceptan valores decimales. <br>"
                 End If
             End If
@@ -336,6 +336,7 @@ Public Class C_Tbl_InfoDetalleAreas
                 str_Valor_Retorno = Convert.ToString(cmd.Parameters("@POU_ID_InfoDetalleAreas").Value)
                 F_SET_INSERT_Tbl_InfoDetalleAreas = str_Valor_Retorno
             Catch ex As Exception
+                cnn.Close()
                 str_mensaje = ex.Message
                 ' The exception text is returned through the same String as a successful
                 ' identifier.
@@ -393,7 +394,7 @@ Public Class C_Tbl_InfoDetalleAreas
                 End If
             End If
             If pID_DetalleAreas <> "T" Then
-                If pID_DetalleAreas.IndexOf(".", 0) > 0 Then
+                If pID_DetalleAreas.IndexOf(".", 0) >= 0 Then
                     str_mensaje += "El campo: pID_DetalleAreas, no se aceptan valores decimales. <br>"
                 End If
             End If
@@ -451,7 +452,7 @@ Public Class C_Tbl_InfoDetalleAreas
                 End If
             End If
             If pID_FichaHistorica <> "T" Then
-                If pID_FichaHistorica.IndexOf(".", 0) > 0 Then
+                If pID_FichaHistorica.IndexOf(".", 0) >= 0 Then
                     str_mensaje += "El campo: pID_FichaHistorica, no se aceptan valores decimales. <br>"
                 End If
             End If
@@ -594,7 +595,7 @@ Public Class C_Tbl_InfoDetalleAreas
                 End If
             End If
             If pID_InfoDetalleAreas <> "T" Then
-                If pID_InfoDetalleAreas.IndexOf(".", 0) > 0 Then
+                If pID_InfoDetalleAreas.IndexOf(".", 0) >= 0 Then
                     str_mensaje += "El campo: pID_InfoDetalleAreas, no se aceptan valores decimales. <br>"
                 End If
             End If
@@ -623,7 +624,7 @@ Public Class C_Tbl_InfoDetalleAreas
                 End If
             End If
             If pID_DetalleAreas <> "T" Then
-                If pID_DetalleAreas.IndexOf(".", 0) > 0 Then
+                If pID_DetalleAreas.IndexOf(".", 0) >= 0 Then
                     str_mensaje += "El campo: pID_DetalleAreas, no se aceptan valores decimales. <br>"
                 End If
             End If
@@ -681,7 +682,7 @@ Public Class C_Tbl_InfoDetalleAreas
                 End If
             End If
             If pID_FichaHistorica <> "T" Then
-                If pID_FichaHistorica.IndexOf(".", 0) > 0 Then
+                If pID_FichaHistorica.IndexOf(".", 0) >= 0 Then
                     str_mensaje += "El campo: pID_FichaHistorica, no se aceptan valores decimales. <br>"
                 End If
             End If
@@ -708,7 +709,7 @@ Public Class C_Tbl_InfoDetalleAreas
                 End If
             End If
             If pStatus <> "T" Then
-                If pStatus.IndexOf(".", 0) > 0 Then
+                If pStatus.IndexOf(".", 0) >= 0 Then
                     str_mensaje += "El campo: pStatus, no se aceptan valores decimales. <br>"
                 End If
             End If
@@ -796,7 +797,7 @@ Public Class C_Tbl_InfoDetalleAreas
                 End If
             End If
             If pID_InfoDetalleAreas <> "T" Then
-                If pID_InfoDetalleAreas.IndexOf(".", 0) > 0 Then
+                If pID_InfoDetalleAreas.IndexOf(".", 0) >= 0 Then
                     str_mensaje += "El campo: pID_InfoDetalleAreas, no se aceptan valores decimales. <br>"
                 End If
             End If
@@ -851,7 +852,7 @@ Public Class C_Tbl_InfoDetalleAreas
                 End If
             End If
             If pStatus <> "T" Then
-                If pStatus.IndexOf(".", 0) > 0 Then
+                If pStatus.IndexOf(".", 0) >= 0 Then
                     str_mensaje += "El campo: pStatus, no se aceptan valores decimales. <br>"
                 End If
             End If

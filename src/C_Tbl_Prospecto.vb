@@ -122,6 +122,7 @@ Public Class C_Tbl_Prospecto
                 str_ID_DatoSalida = Convert.ToString(_Comando.Parameters.Item("@POU_ID_Prospecto").Value)
                 Return str_ID_DatoSalida
             Catch ex As Exception
+                _ConexionSQLServer.Close()
                 str_mensaje = ex.Message
                 Return str_mensaje
             End Try
@@ -208,7 +209,7 @@ Public Class C_Tbl_Prospecto
                 End If
             End If
             If pID_Prospecto <> "T" Then
-                If pID_Prospecto.IndexOf(".", 0) > 0 Then
+                If pID_Prospecto.IndexOf(".", 0) >= 0 Then
                     str_Mensaje = str_Mensaje & "El campo: pID_Prospecto, no se aceptan valores decimales. <br>"
                 End If
             End If
@@ -233,7 +234,7 @@ Public Class C_Tbl_Prospecto
                 End If
             End If
             If pP_NumeroProspecto <> "T" Then
-                If pP_NumeroProspecto.IndexOf(".", 0) > 0 Then
+                If pP_NumeroProspecto.IndexOf(".", 0) >= 0 Then
                     str_Mensaje = str_Mensaje & "El campo: pP_NumeroProspecto, no se aceptan valores decimales. <br>"
                 End If
             End If
@@ -333,7 +334,7 @@ Public Class C_Tbl_Prospecto
                 End If
             End If
             If pP_Lada <> "T" Then
-                If pP_Lada.IndexOf(".", 0) > 0 Then
+                If pP_Lada.IndexOf(".", 0) >= 0 Then
                     str_Mensaje = str_Mensaje & "El campo: pP_Lada, no se aceptan valores decimales. <br>"
                 End If
             End If
@@ -358,7 +359,7 @@ Public Class C_Tbl_Prospecto
                 End If
             End If
             If pP_Numero <> "T" Then
-                If pP_Numero.IndexOf(".", 0) > 0 Then
+                If pP_Numero.IndexOf(".", 0) >= 0 Then
                     str_Mensaje = str_Mensaje & "El campo: pP_Numero, no se aceptan valores decimales. <br>"
                 End If
             End If
@@ -458,7 +459,7 @@ Public Class C_Tbl_Prospecto
                 End If
             End If
             If pP_Costo <> "T" Then
-                If pP_Costo.IndexOf(".", 0) > 0 Then
+                If pP_Costo.IndexOf(".", 0) >= 0 Then
                     str_Mensaje = str_Mensaje & "El campo: pP_Costo, no se aceptan valores decimales. <br>"
                 End If
             End If
@@ -483,7 +484,7 @@ Public Class C_Tbl_Prospecto
                 End If
             End If
             If pStatus <> "T" Then
-                If pStatus.IndexOf(".", 0) > 0 Then
+                If pStatus.IndexOf(".", 0) >= 0 Then
                     str_Mensaje = str_Mensaje & "El campo: pStatus, no se aceptan valores decimales. <br>"
                 End If
             End If
@@ -519,7 +520,7 @@ Public Class C_Tbl_Prospecto
                 End If
             End If
             If pP_NumeroProspecto <> "T" Then
-                If pP_NumeroProspecto.IndexOf(".", 0) > 0 Then
+                If pP_NumeroProspecto.IndexOf(".", 0) >= 0 Then
                     str_Mensaje = str_Mensaje & "El campo: pP_NumeroProspecto, no se aceptan valores decimales. <br>"
                 End If
             End If
@@ -619,7 +620,7 @@ Public Class C_Tbl_Prospecto
                 End If
             End If
             If pP_Lada <> "T" Then
-                If pP_Lada.IndexOf(".", 0) > 0 Then
+                If pP_Lada.IndexOf(".", 0) >= 0 Then
                     str_Mensaje = str_Mensaje & "El campo: pP_Lada, no se aceptan valores decimales. <br>"
                 End If
             End If
@@ -644,7 +645,7 @@ Public Class C_Tbl_Prospecto
                 End If
             End If
             If pP_Numero <> "T" Then
-                If pP_Numero.IndexOf(".", 0) > 0 Then
+                If pP_Numero.IndexOf(".", 0) >= 0 Then
                     str_Mensaje = str_Mensaje & "El campo: pP_Numero, no se aceptan valores decimales. <br>"
                 End If
             End If
@@ -744,7 +745,7 @@ Public Class C_Tbl_Prospecto
                 End If
             End If
             If pP_Costo <> "T" Then
-                If pP_Costo.IndexOf(".", 0) > 0 Then
+                If pP_Costo.IndexOf(".", 0) >= 0 Then
                     str_Mensaje = str_Mensaje & "El campo: pP_Costo, no se aceptan valores decimales. <br>"
                 End If
             End If
@@ -802,7 +803,7 @@ Public Class C_Tbl_Prospecto
                 End If
             End If
             If pID_Prospecto <> "T" Then
-                If pID_Prospecto.IndexOf(".", 0) > 0 Then
+                If pID_Prospecto.IndexOf(".", 0) >= 0 Then
                     str_Mensaje = str_Mensaje & "El campo: pID_Prospecto, no se aceptan valores decimales. <br>"
                 End If
             End If
@@ -827,7 +828,7 @@ Public Class C_Tbl_Prospecto
                 End If
             End If
             If pP_NumeroProspecto <> "T" Then
-                If pP_NumeroProspecto.IndexOf(".", 0) > 0 Then
+                If pP_NumeroProspecto.IndexOf(".", 0) >= 0 Then
                     str_Mensaje = str_Mensaje & "El campo: pP_NumeroProspecto, no se aceptan valores decimales. <br>"
                 End If
             End If
@@ -927,7 +928,7 @@ Public Class C_Tbl_Prospecto
                 End If
             End If
             If pP_Lada <> "T" Then
-                If pP_Lada.IndexOf(".", 0) > 0 Then
+                If pP_Lada.IndexOf(".", 0) >= 0 Then
                     str_Mensaje = str_Mensaje & "El campo: pP_Lada, no se aceptan valores decimales. <br>"
                 End If
             End If
@@ -952,7 +953,7 @@ Public Class C_Tbl_Prospecto
                 End If
             End If
             If pP_Numero <> "T" Then
-                If pP_Numero.IndexOf(".", 0) > 0 Then
+                If pP_Numero.IndexOf(".", 0) >= 0 Then
                     str_Mensaje = str_Mensaje & "El campo: pP_Numero, no se aceptan valores decimales. <br>"
                 End If
             End If
@@ -1052,7 +1053,7 @@ Public Class C_Tbl_Prospecto
                 End If
             End If
             If pP_Costo <> "T" Then
-                If pP_Costo.IndexOf(".", 0) > 0 Then
+                If pP_Costo.IndexOf(".", 0) >= 0 Then
                     str_Mensaje = str_Mensaje & "El campo: pP_Costo, no se aceptan valores decimales. <br>"
                 End If
             End If
@@ -1077,7 +1078,7 @@ Public Class C_Tbl_Prospecto
                 End If
             End If
             If pStatus <> "T" Then
-                If pStatus.IndexOf(".", 0) > 0 Then
+                If pStatus.IndexOf(".", 0) >= 0 Then
                     str_Mensaje = str_Mensaje & "El campo: pStatus, no se aceptan valores decimales. <br>"
                 End If
             End If
@@ -1112,7 +1113,7 @@ Public Class C_Tbl_Prospecto
                 End If
             End If
             If pID_Prospecto <> "T" Then
-                If pID_Prospecto.IndexOf(".", 0) > 0 Then
+                If pID_Prospecto.IndexOf(".", 0) >= 0 Then
                     str_Mensaje = str_Mensaje & "El campo: pID_Prospecto, no se aceptan valores decimales. <br>"
                 End If
             End If
@@ -1157,7 +1158,7 @@ Public Class C_Tbl_Prospecto
                 End If
             End If
             If pStatus <> "T" Then
-                If pStatus.IndexOf(".", 0) > 0 Then
+                If pStatus.IndexOf(".", 0) >= 0 Then
                     str_Mensaje = str_Mensaje & "El campo: pStatus, no se aceptan valores decimales. <br>"
                 End If
             End If

@@ -84,20 +84,37 @@ Public Module M_Pruebas
     Public Sub F_UnaFila(ByVal Dts_Datos As DataSet)
         F_Iguales(F_Fila(Dts_Datos), "Codigo", "1", "Mensaje", "1")
     End Sub
+
+    ''' <summary>
+    ''' Calls an insert twice through a pool of one connection, on a server where every call fails.
+    ''' The second call gets the same error, not a pool time-out, only if the first gave its
+    ''' connection back.
+    ''' </summary>
+    Public Sub F_LiberaConexion(ByVal str_ConexionFallida As String, ByVal F_Inserta As Func(Of String, String))
+        Dim str_Conexion As String = str_ConexionFallida & ";Max Pool Size=1;Connect Timeout=2;Application Name=" & Guid.NewGuid().ToString()
+        Assert.Equal(F_Inserta(str_Conexion), F_Inserta(str_Conexion))
+    End Sub
 #End Region
 
 End Module
 
 ''' <summary>
 ''' Starts the SQL Server stand-in in-process on a free port, over the MariaDB database that
-''' stubs/mariadb.sh sets up.
+''' stubs/mariadb.sh sets up, and a second one over a database that does not exist, where every
+''' procedure call fails.
 ''' </summary>
 Public Class C_Servidor
     Public ReadOnly str_Conexion As String
+    Public ReadOnly str_ConexionFallida As String
 
     Public Sub New()
-        Dim Srv_TDS As New SqlServer.C_ServidorTDS(0, SqlServer.C_ServidorTDS.str_ConexionMariaDB_Defecto)
-        Srv_TDS.F_Inicia()
-        str_Conexion = "Data Source=127.0.0.1," & Srv_TDS.Puerto & ";User ID=sa;Password=x"
+        str_Conexion = F_Inicia(SqlServer.C_ServidorTDS.str_ConexionMariaDB_Defecto)
+        str_ConexionFallida = F_Inicia(SqlServer.C_ServidorTDS.str_ConexionMariaDB_Defecto.Replace("Database=BObveDex", "Database=NoExiste"))
     End Sub
+
+    Private Function F_Inicia(ByVal str_ConexionMariaDB As String) As String
+        Dim Srv_TDS As New SqlServer.C_ServidorTDS(0, str_ConexionMariaDB)
+        Srv_TDS.F_Inicia()
+        Return "Data Source=127.0.0.1," & Srv_TDS.Puerto & ";User ID=sa;Password=x"
+    End Function
 End Class

@@ -6,9 +6,11 @@ Public Class T_Trabajos
     Implements IClassFixture(Of C_Servidor)
 
     Private ReadOnly str_Conexion As String
+    Private ReadOnly str_ConexionFallida As String
 
     Public Sub New(ByVal Srv_Prueba As C_Servidor)
         str_Conexion = Srv_Prueba.str_Conexion
+        str_ConexionFallida = Srv_Prueba.str_ConexionFallida
     End Sub
 
 #Region "C_Tbl_Areas"
@@ -17,6 +19,7 @@ Public Class T_Trabajos
     <Fact>
     Public Sub F_SET_INSERT_Tbl_Areas_Devuelve_Clave()
         Assert.Matches("^[1-9][0-9]*$", Areas.F_SET_INSERT_Tbl_Areas("7", "Ventas", "ana", str_Conexion))
+        F_LiberaConexion(str_ConexionFallida, Function(str_Cnn) Areas.F_SET_INSERT_Tbl_Areas("7", "Ventas", "ana", str_Cnn))
     End Sub
 
     <Fact>
@@ -56,6 +59,7 @@ Public Class T_Trabajos
     <Fact>
     Public Sub F_SET_INSERT_Tbl_DetalleAreas_Devuelve_Clave()
         Assert.Matches("^[1-9][0-9]*$", DetalleAreas.F_SET_INSERT_Tbl_DetalleAreas("3", "4", "Cajas", "ana", str_Conexion))
+        F_LiberaConexion(str_ConexionFallida, Function(str_Cnn) DetalleAreas.F_SET_INSERT_Tbl_DetalleAreas("3", "4", "Cajas", "ana", str_Cnn))
     End Sub
 
     <Fact>
@@ -85,6 +89,7 @@ Public Class T_Trabajos
     <Fact>
     Public Sub F_SET_INSERT_Tbl_ImagenesDetalleAreas_Devuelve_Clave()
         Assert.Matches("^[1-9][0-9]*$", ImagenesDetalleAreas.F_SET_INSERT_Tbl_ImagenesDetalleAreas("3", "http://img/a.png", "ana", str_Conexion))
+        F_LiberaConexion(str_ConexionFallida, Function(str_Cnn) ImagenesDetalleAreas.F_SET_INSERT_Tbl_ImagenesDetalleAreas("3", "http://img/a.png", "ana", str_Cnn))
     End Sub
 
     <Fact>
@@ -114,6 +119,7 @@ Public Class T_Trabajos
     <Fact>
     Public Sub F_SET_INSERT_Tbl_ImagenesHome_Devuelve_Clave()
         Assert.Matches("^[1-9][0-9]*$", ImagenesHome.F_SET_INSERT_Tbl_ImagenesHome("http://img/h.png", "ana", str_Conexion))
+        F_LiberaConexion(str_ConexionFallida, Function(str_Cnn) ImagenesHome.F_SET_INSERT_Tbl_ImagenesHome("http://img/h.png", "ana", str_Cnn))
     End Sub
 
     <Fact>
@@ -143,6 +149,7 @@ Public Class T_Trabajos
     <Fact>
     Public Sub F_SET_INSERT_Tbl_InfoDetalleAreas_Devuelve_Clave()
         Assert.Matches("^[1-9][0-9]*$", InfoDetalleAreas.F_SET_INSERT_Tbl_InfoDetalleAreas("3", "Puebla", "Santa Ana", "9", "ana", str_Conexion))
+        F_LiberaConexion(str_ConexionFallida, Function(str_Cnn) InfoDetalleAreas.F_SET_INSERT_Tbl_InfoDetalleAreas("3", "Puebla", "Santa Ana", "9", "ana", str_Cnn))
     End Sub
 
     <Fact>
@@ -180,6 +187,7 @@ Public Class T_Trabajos
     <Fact>
     Public Sub F_SET_INSERT_Tbl_Prospecto_Devuelve_Clave()
         Assert.Matches("^[1-9][0-9]*$", F_InsertaProspecto())
+        F_LiberaConexion(str_ConexionFallida, Function(str_Cnn) Prospecto.F_SET_INSERT_Tbl_Prospecto("10", "Ana", "Lopez", "Diaz", "ana@correo.mx", "55", "12345678", "Ventas", "Nuevo", "Retail", "Tarjeta", "500", "ana", str_Cnn))
     End Sub
 
     <Fact>
