@@ -41,10 +41,8 @@ Public Class C_Tbl_Areas
     ''' the exception text, so callers get every outcome as a plain string.
     ''' </summary>
     Public Function F_SET_INSERT_Tbl_Areas(ByVal pCve_Area As String, ByVal pA_Descripcion As String, ByVal pUsuario As String, ByVal str_NombreDataBase As String) As String
-        Dim Dts_Datos As New DataSet
         Dim str_Mensaje_Validacion As String
         Dim str_Mensaje_Retorno As String
-        Dim strConnString As String
         Dim SQL_Connection As New SqlConnection
         Dim SQL_Command As New SqlCommand
         Dim SQL_Parameter_Input As New SqlParameter
@@ -54,8 +52,7 @@ Public Class C_Tbl_Areas
             Try
                 ' Here str_NombreDataBase is used directly as the connection string, while the
                 ' other methods hand it to helper functions.
-                strConnString = str_NombreDataBase
-                SQL_Connection = New SqlConnection(strConnString)
+                SQL_Connection = New SqlConnection(str_NombreDataBase)
                 SQL_Command = New SqlCommand("SP_SET_INSERT_Tbl_Areas ", SQL_Connection)
                 SQL_Command.CommandType = CommandType.StoredProcedure
 

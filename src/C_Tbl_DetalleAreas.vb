@@ -19,10 +19,8 @@ Public Class C_Tbl_DetalleAreas
         End If
     End Function
     Public Function F_SET_INSERT_Tbl_DetalleAreas(ByVal pID_Areas As String, ByVal pCve_DetalleArea As String, ByVal pDA_Descripcion As String, ByVal pUsuario As String, ByVal str_NombreDataBase As String) As String
-        Dim ds_datos As New DataSet
         Dim str_mensaje_error As String = Validar_Datos_Insert_Tbl_DetalleAreas(pID_Areas, pCve_DetalleArea, pDA_Descripcion, pUsuario)
 
-        Dim str_conexion As String
         Dim objConn As New SqlConnection
         Dim objCmd As New SqlCommand
         Dim objParams As New SqlParameter
@@ -30,8 +28,7 @@ Public Class C_Tbl_DetalleAreas
 
         If str_mensaje_error = "" Then
             Try
-                str_conexion = str_NombreDataBase
-                objConn = New SqlConnection(str_conexion)
+                objConn = New SqlConnection(str_NombreDataBase)
                 objCmd = New SqlCommand("SP_SET_INSERT_Tbl_DetalleAreas ", objConn)
                 objCmd.CommandType = CommandType.StoredProcedure
                 objParams = New SqlParameter("@PIN_ID_Areas", SqlDbType.Decimal, 100)

@@ -27,7 +27,6 @@ Public Class C_Tbl_ImagenesDetalleAreas
 
 #Region "Funcion Insert"
     Public Function F_SET_INSERT_Tbl_ImagenesDetalleAreas(ByVal pID_DetalleAreas As String, ByVal pFDA_URLImagen As String, ByVal pUsuario As String, ByVal str_NombreDataBase As String) As String
-        Dim myResultSet As New DataSet
         Dim Str_MensajeError As String = Validar_Datos_Insert_Tbl_ImagenesDetalleAreas(pID_DetalleAreas, pFDA_URLImagen, pUsuario)
         Dim Cnx_Sucursales As SqlConnection = New SqlConnection
         If Str_MensajeError = "" Then
@@ -35,9 +34,7 @@ Public Class C_Tbl_ImagenesDetalleAreas
                 Dim MyResultado_Scalar As String
                 Dim Cmd_Sucursales As SqlCommand = New SqlCommand
                 Dim prm_Parametro As SqlParameter = New SqlParameter
-                Dim Str_Conexion As String
-                Str_Conexion = str_NombreDataBase
-                Cnx_Sucursales = New SqlConnection(Str_Conexion)
+                Cnx_Sucursales = New SqlConnection(str_NombreDataBase)
                 Cmd_Sucursales = New SqlCommand("SP_SET_INSERT_Tbl_ImagenesDetalleAreas ", Cnx_Sucursales)
                 Cmd_Sucursales.CommandType = CommandType.StoredProcedure
 

@@ -42,12 +42,10 @@ Public Class C_Tbl_ImagenesHome
     ''' </summary>
     Public Function F_SET_INSERT_Tbl_ImagenesHome(ByVal pIH_URLImagen As String, ByVal pUsuario As String, ByVal str_NombreDataBase As String) As String
 
-        Dim mds_DataSet As New DataSet
         Dim str_mensajeValidacion As String
         Dim MyConnection As New SqlClient.SqlConnection()
         Dim MyCommand As New SqlCommand
         Dim y_prm_parameter As New SqlParameter
-        Dim str_cadenaSQL As String
 
         'VALIDAMOS QUE LOS DATOS SEAN CORRECTOS
         str_mensajeValidacion = Validar_Datos_Insert_Tbl_ImagenesHome(pIH_URLImagen, pUsuario)
@@ -57,8 +55,7 @@ Public Class C_Tbl_ImagenesHome
 
                 ' Here the argument goes straight to SqlConnection, so in this method it must be a
                 ' full connection string.
-                str_cadenaSQL = str_NombreDataBase
-                MyConnection = New SqlClient.SqlConnection(str_cadenaSQL)
+                MyConnection = New SqlClient.SqlConnection(str_NombreDataBase)
                 MyCommand = New SqlCommand("SP_SET_INSERT_Tbl_ImagenesHome ", MyConnection)
                 MyCommand.CommandType = CommandType.StoredProcedure
 

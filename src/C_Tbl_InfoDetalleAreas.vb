@@ -266,8 +266,7 @@ Public Class C_Tbl_InfoDetalleAreas
                                                       ByVal pID_FichaHistorica As String,
                                                       ByVal pUsuario As String, ByVal str_NombreDataBase As String) As String
 
-        Dim DS_Resultado As New DataSet
-        Dim str_Valor_Retorno, str_Error As String
+        Dim str_Valor_Retorno As String
         Dim cnn As New System.Data.SqlClient.SqlConnection
         Dim cmd As New System.Data.SqlClient.SqlCommand
         Dim param As New System.Data.SqlClient.SqlParameter
@@ -282,8 +281,7 @@ Public Class C_Tbl_InfoDetalleAreas
             Try
                 ' Unlike the other methods, str_NombreDataBase is used here directly as the
                 ' connection string rather than being passed to a helper.
-                str_Error = str_NombreDataBase
-                cnn = New System.Data.SqlClient.SqlConnection(str_Error) 'DataBase
+                cnn = New System.Data.SqlClient.SqlConnection(str_NombreDataBase)
                 cmd = New System.Data.SqlClient.SqlCommand("SP_SET_INSERT_Tbl_InfoDetalleAreas ", cnn)
                 cmd.CommandType = CommandType.StoredProcedure
 

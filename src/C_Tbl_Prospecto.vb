@@ -29,9 +29,7 @@ Public Class C_Tbl_Prospecto
 
     Public Function F_SET_INSERT_Tbl_Prospecto(ByVal pP_NumeroProspecto As String, ByVal pP_Nombre As String, ByVal pP_Paterno As String, ByVal pP_Materno As String, ByVal pP_Correo As String, ByVal pP_Lada As String, ByVal pP_Numero As String, ByVal pP_Area As String, ByVal pP_Tipo As String, ByVal pP_Nicho As String, ByVal pP_Pago As String, ByVal pP_Costo As String, ByVal pUsuario As String, ByVal str_NombreDataBase As String) As String
 
-        Dim DSR_Resultado As New DataSet
         Dim str_ValidaDatos As String
-        Dim strID_DatoSalida As String
         Dim str_ID_DatoSalida As String
         Dim _ConexionSQLServer = New SqlConnection
         Dim _Comando = New SqlCommand
@@ -41,8 +39,7 @@ Public Class C_Tbl_Prospecto
 
         If str_ValidaDatos = "" Then
             Try
-                strID_DatoSalida = str_NombreDataBase
-                _ConexionSQLServer = New SqlConnection(strID_DatoSalida)
+                _ConexionSQLServer = New SqlConnection(str_NombreDataBase)
                 _Comando = New SqlCommand("SP_SET_INSERT_Tbl_Prospecto ", _ConexionSQLServer)
                 _Comando.CommandType = CommandType.StoredProcedure
 
