@@ -274,7 +274,7 @@ Public Class C_Tbl_Areas
         Catch ex As Exception
             ' Any exception replaces the messages collected so far with the exception text. That
             ' text is still non-empty, so the caller treats the input as invalid.
-            str_Mensaje_Retorno = ex.Message.ToString
+            str_Mensaje_Retorno = ex.Message
             Return str_Mensaje_Retorno
         End Try
     End Function
@@ -353,7 +353,7 @@ Public Class C_Tbl_Areas
             End If
             Return str_Mensaje_Retorno
         Catch ex As Exception
-            str_Mensaje_Retorno = ex.Message.ToString
+            str_Mensaje_Retorno = ex.Message
             Return str_Mensaje_Retorno
         End Try
     End Function
@@ -462,7 +462,7 @@ Public Class C_Tbl_Areas
 
             Return str_Mensaje_Retorno
         Catch ex As Exception
-            str_Mensaje_Retorno = ex.Message.ToString
+            str_Mensaje_Retorno = ex.Message
             Return str_Mensaje_Retorno
         End Try
     End Function
@@ -552,7 +552,7 @@ Public Class C_Tbl_Areas
 
             Return str_Mensaje_Retorno
         Catch ex As Exception
-            str_Mensaje_Retorno = ex.Message.ToString
+            str_Mensaje_Retorno = ex.Message
             Return str_Mensaje_Retorno
         End Try
     End Function

@@ -123,12 +123,12 @@ Public Class C_Tbl_DetalleAreas
                 End If
             End If
             If pID_DetalleAreas <> "T" Then
-                If Val(pID_DetalleAreas) < CDbl(0.0) Then
+                If Val(pID_DetalleAreas) < 0 Then
                     str_mensaje_error = str_mensaje_error + "El campo: pID_DetalleAreas, no se aceptan valores negativos. <br>"
                 End If
             End If
             If pID_DetalleAreas <> "T" Then
-                If Not pID_DetalleAreas.IndexOf(".", 0) < 0 Then
+                If pID_DetalleAreas.IndexOf(".", 0) >= 0 Then
                     str_mensaje_error = str_mensaje_error + "El campo: pID_DetalleAreas, no se aceptan valores decimales. <br>"
                 End If
             End If
@@ -148,12 +148,12 @@ Public Class C_Tbl_DetalleAreas
                 End If
             End If
             If pID_Areas <> "T" Then
-                If Val(pID_Areas) < CDbl(0.0) Then
+                If Val(pID_Areas) < 0 Then
                     str_mensaje_error = str_mensaje_error + "El campo: pID_Areas, no se aceptan valores negativos. <br>"
                 End If
             End If
             If pID_Areas <> "T" Then
-                If Not pID_Areas.IndexOf(".", 0) < 0 Then
+                If pID_Areas.IndexOf(".", 0) >= 0 Then
                     str_mensaje_error = str_mensaje_error + "El campo: pID_Areas, no se aceptan valores decimales. <br>"
                 End If
             End If
@@ -173,12 +173,12 @@ Public Class C_Tbl_DetalleAreas
                 End If
             End If
             If pCve_DetalleArea <> "T" Then
-                If Val(pCve_DetalleArea) < CDbl(0.0) Then
+                If Val(pCve_DetalleArea) < 0 Then
                     str_mensaje_error = str_mensaje_error + "El campo: pCve_DetalleArea, no se aceptan valores negativos. <br>"
                 End If
             End If
             If pCve_DetalleArea <> "T" Then
-                If Not pCve_DetalleArea.IndexOf(".", 0) < 0 Then
+                If pCve_DetalleArea.IndexOf(".", 0) >= 0 Then
                     str_mensaje_error = str_mensaje_error + "El campo: pCve_DetalleArea, no se aceptan valores decimales. <br>"
                 End If
             End If
@@ -193,7 +193,7 @@ Public Class C_Tbl_DetalleAreas
                 End If
             End If
             If pDA_Descripcion <> "T" Then
-                If pDA_Descripcion.Length > CDbl(50.0) Then
+                If pDA_Descripcion.Length > 50 Then
                     str_mensaje_error = str_mensaje_error + "El campo: pDA_Descripcion, supera la longitud permitida. Longitud Permitida: 50.<br>"
                 End If
             End If
@@ -213,18 +213,18 @@ Public Class C_Tbl_DetalleAreas
                 End If
             End If
             If pStatus <> "T" Then
-                If Val(pStatus) < CDbl(0.0) Then
+                If Val(pStatus) < 0 Then
                     str_mensaje_error = str_mensaje_error + "El campo: pStatus, no se aceptan valores negativos. <br>"
                 End If
             End If
             If pStatus <> "T" Then
-                If Not pStatus.IndexOf(".", 0) < 0 Then
+                If pStatus.IndexOf(".", 0) >= 0 Then
                     str_mensaje_error = str_mensaje_error + "El campo: pStatus, no se aceptan valores decimales. <br>"
                 End If
             End If
             Return str_mensaje_error
         Catch ex As Exception
-            str_mensaje_error = ex.Message.ToString()
+            str_mensaje_error = ex.Message
             Return str_mensaje_error
         End Try
     End Function
@@ -247,12 +247,12 @@ Public Class C_Tbl_DetalleAreas
                 End If
             End If
             If pID_Areas <> "T" Then
-                If Val(pID_Areas) < CDbl(0.0) Then
+                If Val(pID_Areas) < 0 Then
                     str_mensaje_error = str_mensaje_error + "El campo: pID_Areas, no se aceptan valores negativos. <br>"
                 End If
             End If
             If pID_Areas <> "T" Then
-                If Not pID_Areas.IndexOf(".", 0) < 0 Then
+                If pID_Areas.IndexOf(".", 0) >= 0 Then
                     str_mensaje_error = str_mensaje_error + "El campo: pID_Areas, no se aceptan valores decimales. <br>"
                 End If
             End If
@@ -272,12 +272,12 @@ Public Class C_Tbl_DetalleAreas
                 End If
             End If
             If pCve_DetalleArea <> "T" Then
-                If Val(pCve_DetalleArea) < CDbl(0.0) Then
+                If Val(pCve_DetalleArea) < 0 Then
                     str_mensaje_error = str_mensaje_error + "El campo: pCve_DetalleArea, no se aceptan valores negativos. <br>"
                 End If
             End If
             If pCve_DetalleArea <> "T" Then
-                If Not pCve_DetalleArea.IndexOf(".", 0) < 0 Then
+                If pCve_DetalleArea.IndexOf(".", 0) >= 0 Then
                     str_mensaje_error = str_mensaje_error + "El campo: pCve_DetalleArea, no se aceptan valores decimales. <br>"
                 End If
             End If
@@ -292,7 +292,7 @@ Public Class C_Tbl_DetalleAreas
                 End If
             End If
             If pDA_Descripcion <> "T" Then
-                If pDA_Descripcion.Length > CDbl(50.0) Then
+                If pDA_Descripcion.Length > 50 Then
                     str_mensaje_error = str_mensaje_error + "El campo: pDA_Descripcion, supera la longitud permitida. Longitud Permitida: 50.<br>"
                 End If
             End If
@@ -312,13 +312,13 @@ Public Class C_Tbl_DetalleAreas
                 End If
             End If
             If pUsuario <> "T" Then
-                If pUsuario.Length > CDbl(20.0) Then
+                If pUsuario.Length > 20 Then
                     str_mensaje_error = str_mensaje_error + "El campo: pUsuario, supera la longitud permitida. Longitud Permitida: 20.<br>"
                 End If
             End If
             Return str_mensaje_error
         Catch ex As Exception
-            str_mensaje_error = ex.Message.ToString()
+            str_mensaje_error = ex.Message
             Return str_mensaje_error
         End Try
     End Function
@@ -341,12 +341,12 @@ Public Class C_Tbl_DetalleAreas
                 End If
             End If
             If pID_DetalleAreas <> "T" Then
-                If Val(pID_DetalleAreas) < CDbl(0.0) Then
+                If Val(pID_DetalleAreas) < 0 Then
                     str_mensaje_error = str_mensaje_error + "El campo: pID_DetalleAreas, no se aceptan valores negativos. <br>"
                 End If
             End If
             If pID_DetalleAreas <> "T" Then
-                If Not pID_DetalleAreas.IndexOf(".", 0) < 0 Then
+                If pID_DetalleAreas.IndexOf(".", 0) >= 0 Then
                     str_mensaje_error = str_mensaje_error + "El campo: pID_DetalleAreas, no se aceptan valores decimales. <br>"
                 End If
             End If
@@ -366,12 +366,12 @@ Public Class C_Tbl_DetalleAreas
                 End If
             End If
             If pID_Areas <> "T" Then
-                If Val(pID_Areas) < CDbl(0.0) Then
+                If Val(pID_Areas) < 0 Then
                     str_mensaje_error = str_mensaje_error + "El campo: pID_Areas, no se aceptan valores negativos. <br>"
                 End If
             End If
             If pID_Areas <> "T" Then
-                If Not pID_Areas.IndexOf(".", 0) < 0 Then
+                If pID_Areas.IndexOf(".", 0) >= 0 Then
                     str_mensaje_error = str_mensaje_error + "El campo: pID_Areas, no se aceptan valores decimales. <br>"
                 End If
             End If
@@ -391,12 +391,12 @@ Public Class C_Tbl_DetalleAreas
                 End If
             End If
             If pCve_DetalleArea <> "T" Then
-                If Val(pCve_DetalleArea) < CDbl(0.0) Then
+                If Val(pCve_DetalleArea) < 0 Then
                     str_mensaje_error = str_mensaje_error + "El campo: pCve_DetalleArea, no se aceptan valores negativos. <br>"
                 End If
             End If
             If pCve_DetalleArea <> "T" Then
-                If Not pCve_DetalleArea.IndexOf(".", 0) < 0 Then
+                If pCve_DetalleArea.IndexOf(".", 0) >= 0 Then
                     str_mensaje_error = str_mensaje_error + "El campo: pCve_DetalleArea, no se aceptan valores decimales. <br>"
                 End If
             End If
@@ -411,7 +411,7 @@ Public Class C_Tbl_DetalleAreas
                 End If
             End If
             If pDA_Descripcion <> "T" Then
-                If pDA_Descripcion.Length > CDbl(50.0) Then
+                If pDA_Descripcion.Length > 50 Then
                     str_mensaje_error = str_mensaje_error + "El campo: pDA_Descripcion, supera la longitud permitida. Longitud Permitida: 50.<br>"
                 End If
             End If
@@ -431,18 +431,18 @@ Public Class C_Tbl_DetalleAreas
                 End If
             End If
             If pStatus <> "T" Then
-                If Val(pStatus) < CDbl(0.0) Then
+                If Val(pStatus) < 0 Then
                     str_mensaje_error = str_mensaje_error + "El campo: pStatus, no se aceptan valores negativos. <br>"
                 End If
             End If
             If pStatus <> "T" Then
-                If Not pStatus.IndexOf(".", 0) < 0 Then
+                If pStatus.IndexOf(".", 0) >= 0 Then
                     str_mensaje_error = str_mensaje_error + "El campo: pStatus, no se aceptan valores decimales. <br>"
                 End If
             End If
             Return str_mensaje_error
         Catch ex As Exception
-            str_mensaje_error = ex.Message.ToString()
+            str_mensaje_error = ex.Message
             Return str_mensaje_error
         End Try
     End Function
@@ -465,12 +465,12 @@ Public Class C_Tbl_DetalleAreas
                 End If
             End If
             If pID_DetalleAreas <> "T" Then
-                If Val(pID_DetalleAreas) < CDbl(0.0) Then
+                If Val(pID_DetalleAreas) < 0 Then
                     str_mensaje_error = str_mensaje_error + "El campo: pID_DetalleAreas, no se aceptan valores negativos. <br>"
                 End If
             End If
             If pID_DetalleAreas <> "T" Then
-                If Not pID_DetalleAreas.IndexOf(".", 0) < 0 Then
+                If pID_DetalleAreas.IndexOf(".", 0) >= 0 Then
                     str_mensaje_error = str_mensaje_error + "El campo: pID_DetalleAreas, no se aceptan valores decimales. <br>"
                 End If
             End If
@@ -490,7 +490,7 @@ Public Class C_Tbl_DetalleAreas
                 End If
             End If
             If pUsuario <> "T" Then
-                If pUsuario.Length > CDbl(20.0) Then
+                If pUsuario.Length > 20 Then
                     str_mensaje_error = str_mensaje_error + "El campo: pUsuario, supera la longitud permitida. Longitud Permitida: 20.<br>"
                 End If
             End If
@@ -510,18 +510,18 @@ Public Class C_Tbl_DetalleAreas
                 End If
             End If
             If pStatus <> "T" Then
-                If Val(pStatus) < CDbl(0.0) Then
+                If Val(pStatus) < 0 Then
                     str_mensaje_error = str_mensaje_error + "El campo: pStatus, no se aceptan valores negativos. <br>"
                 End If
             End If
             If pStatus <> "T" Then
-                If Not pStatus.IndexOf(".", 0) < 0 Then
+                If pStatus.IndexOf(".", 0) >= 0 Then
                     str_mensaje_error = str_mensaje_error + "El campo: pStatus, no se aceptan valores decimales. <br>"
                 End If
             End If
             Return str_mensaje_error
         Catch ex As Exception
-            str_mensaje_error = ex.Message.ToString()
+            str_mensaje_error = ex.Message
             Return str_mensaje_error
         End Try
     End Function

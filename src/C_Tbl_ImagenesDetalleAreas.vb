@@ -228,7 +228,7 @@ Public Class C_Tbl_ImagenesDetalleAreas
             Return Str_Mensaje
 
         Catch ex As Exception
-            Str_Mensaje = ex.Message.ToString
+            Str_Mensaje = ex.Message
             Return Str_Mensaje
         End Try
     End Function
@@ -305,7 +305,7 @@ Public Class C_Tbl_ImagenesDetalleAreas
             Return Str_Mensaje
 
         Catch ex As Exception
-            Str_Mensaje = ex.Message.ToString
+            Str_Mensaje = ex.Message
             Return Str_Mensaje
         End Try
     End Function
@@ -414,7 +414,7 @@ Public Class C_Tbl_ImagenesDetalleAreas
             Return Str_Mensaje
 
         Catch ex As Exception
-            Str_Mensaje = ex.Message.ToString
+            Str_Mensaje = ex.Message
             Return Str_Mensaje
         End Try
     End Function
@@ -501,7 +501,7 @@ Public Class C_Tbl_ImagenesDetalleAreas
             Return Str_Mensaje
 
         Catch ex As Exception
-            Str_Mensaje = ex.Message.ToString
+            Str_Mensaje = ex.Message
             Return Str_Mensaje
         End Try
     End Function

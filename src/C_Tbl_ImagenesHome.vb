@@ -247,7 +247,7 @@ Public Class C_Tbl_ImagenesHome
             ' A Nothing argument reaches .Length or .IndexOf and throws. The exception message
             ' then replaces any messages already collected. Because it is not empty, it still
             ' stops the caller from going on.
-            str_mensaje = ex.Message.ToString
+            str_mensaje = ex.Message
             Return str_mensaje
         End Try
     End Function
@@ -301,7 +301,7 @@ Public Class C_Tbl_ImagenesHome
 
             Return str_mensaje
         Catch ex As Exception
-            str_mensaje = ex.Message.ToString
+            str_mensaje = ex.Message
             Return str_mensaje
         End Try
     End Function
@@ -392,7 +392,7 @@ Public Class C_Tbl_ImagenesHome
 
             Return str_mensaje
         Catch ex As Exception
-            str_mensaje = ex.Message.ToString
+            str_mensaje = ex.Message
             Return str_mensaje
         End Try
     End Function
@@ -490,7 +490,7 @@ Public Class C_Tbl_ImagenesHome
 
             Return str_mensaje
         Catch ex As Exception
-            str_mensaje = ex.Message.ToString
+            str_mensaje = ex.Message
             Return str_mensaje
         End Try
     End Function

@@ -242,7 +242,7 @@ Public Class C_Tbl_InfoDetalleAreas
             Validar_Datos_Get_Tbl_InfoDetalleAreas = str_mensaje
 
         Catch ex As Exception
-            str_mensaje = ex.Message.ToString
+            str_mensaje = ex.Message
             Return str_mensaje
         End Try
 
@@ -487,7 +487,7 @@ Public Class C_Tbl_InfoDetalleAreas
             Validar_Datos_Insert_Tbl_InfoDetalleAreas = str_mensaje
 
         Catch ex As Exception
-            str_mensaje = ex.Message.ToString
+            str_mensaje = ex.Message
             Return str_mensaje
         End Try
 
@@ -715,7 +715,7 @@ Public Class C_Tbl_InfoDetalleAreas
             ' An empty result here means every checked field passed.
             Validar_Datos_Update_Tbl_InfoDetalleAreas = str_mensaje
         Catch ex As Exception
-            str_mensaje = ex.Message.ToString
+            str_mensaje = ex.Message
             Return str_mensaje
         End Try
     End Function
@@ -857,7 +857,7 @@ Public Class C_Tbl_InfoDetalleAreas
 
             Validar_Datos_Update_Sts_Tbl_InfoDetalleAreas = str_mensaje
         Catch ex As Exception
-            str_mensaje = ex.Message.ToString
+            str_mensaje = ex.Message
             Return str_mensaje
         End Try
     End Function

@@ -488,7 +488,7 @@ Public Class C_Tbl_Prospecto
 
             Return str_Mensaje
         Catch ex As Exception
-            str_Mensaje = ex.Message.ToString()
+            str_Mensaje = ex.Message
             Return str_Mensaje
         End Try
     End Function
@@ -769,7 +769,7 @@ Public Class C_Tbl_Prospecto
 
             Return str_Mensaje
         Catch ex As Exception
-            str_Mensaje = ex.Message.ToString()
+            str_Mensaje = ex.Message
             Return str_Mensaje
         End Try
     End Function
@@ -1081,7 +1081,7 @@ Public Class C_Tbl_Prospecto
             End If
             Return str_Mensaje
         Catch ex As Exception
-            str_Mensaje = ex.Message.ToString()
+            str_Mensaje = ex.Message
             Return str_Mensaje
         End Try
     End Function
@@ -1161,7 +1161,7 @@ Public Class C_Tbl_Prospecto
             End If
             Return str_Mensaje
         Catch ex As Exception
-            str_Mensaje = ex.Message.ToString()
+            str_Mensaje = ex.Message
             Return str_Mensaje
         End Try
     End Function
