@@ -130,7 +130,7 @@ Public Class C_Tbl_Areas
     End Function
 #End Region
 
-#Region "UPDATE"
+#Region "UPDATE STS"
     ''' <summary>
     ''' Changes only the status of an area. The ID, user and status are the only inputs.
     ''' </summary>

@@ -28,45 +28,45 @@ Public Class C_Tbl_ImagenesDetalleAreas
 #Region "Funcion Insert"
     Public Function F_SET_INSERT_Tbl_ImagenesDetalleAreas(ByVal pID_DetalleAreas As String, ByVal pFDA_URLImagen As String, ByVal pUsuario As String, ByVal str_NombreDataBase As String) As String
         Dim Str_MensajeError As String = Validar_Datos_Insert_Tbl_ImagenesDetalleAreas(pID_DetalleAreas, pFDA_URLImagen, pUsuario)
-        Dim Cnx_Sucursales As SqlConnection = New SqlConnection
+        Dim Cnx_ImagenesDetalleAreas As SqlConnection = New SqlConnection
         If Str_MensajeError = "" Then
             Try
-                Dim MyResultado_Scalar As String
-                Dim Cmd_Sucursales As SqlCommand = New SqlCommand
+                Dim Str_ID_ImagenesDetalleAreas As String
+                Dim Cmd_ImagenesDetalleAreas As SqlCommand = New SqlCommand
                 Dim prm_Parametro As SqlParameter = New SqlParameter
-                Cnx_Sucursales = New SqlConnection(str_NombreDataBase)
-                Cmd_Sucursales = New SqlCommand("SP_SET_INSERT_Tbl_ImagenesDetalleAreas ", Cnx_Sucursales)
-                Cmd_Sucursales.CommandType = CommandType.StoredProcedure
+                Cnx_ImagenesDetalleAreas = New SqlConnection(str_NombreDataBase)
+                Cmd_ImagenesDetalleAreas = New SqlCommand("SP_SET_INSERT_Tbl_ImagenesDetalleAreas ", Cnx_ImagenesDetalleAreas)
+                Cmd_ImagenesDetalleAreas.CommandType = CommandType.StoredProcedure
 
                 prm_Parametro = New SqlParameter("@PIN_ID_DetalleAreas", SqlDbType.Decimal, 100)
                 prm_Parametro.Direction = ParameterDirection.Input
                 prm_Parametro.Value = pID_DetalleAreas
-                Cmd_Sucursales.Parameters.Add(prm_Parametro)
+                Cmd_ImagenesDetalleAreas.Parameters.Add(prm_Parametro)
 
                 prm_Parametro = New SqlParameter("@PIN_FDA_URLImagen", SqlDbType.NVarChar, 100)
                 prm_Parametro.Direction = ParameterDirection.Input
                 prm_Parametro.Value = pFDA_URLImagen
-                Cmd_Sucursales.Parameters.Add(prm_Parametro)
+                Cmd_ImagenesDetalleAreas.Parameters.Add(prm_Parametro)
 
                 prm_Parametro = New SqlParameter("@PIN_Usuario", SqlDbType.NVarChar, 100)
                 prm_Parametro.Direction = ParameterDirection.Input
                 prm_Parametro.Value = pUsuario
-                Cmd_Sucursales.Parameters.Add(prm_Parametro)
+                Cmd_ImagenesDetalleAreas.Parameters.Add(prm_Parametro)
 
                 prm_Parametro = New SqlParameter("@POU_ID_ImagenesDetalleAreas", SqlDbType.Decimal, 100)
                 prm_Parametro.Direction = ParameterDirection.Output
-                Cmd_Sucursales.Parameters.Add(prm_Parametro)
+                Cmd_ImagenesDetalleAreas.Parameters.Add(prm_Parametro)
 
 
-                Cnx_Sucursales.Open()
-                Cmd_Sucursales.ExecuteNonQuery()
-                Cnx_Sucursales.Close()
+                Cnx_ImagenesDetalleAreas.Open()
+                Cmd_ImagenesDetalleAreas.ExecuteNonQuery()
+                Cnx_ImagenesDetalleAreas.Close()
 
-                MyResultado_Scalar = Convert.ToString(Cmd_Sucursales.Parameters("@POU_ID_ImagenesDetalleAreas").Value)
+                Str_ID_ImagenesDetalleAreas = Convert.ToString(Cmd_ImagenesDetalleAreas.Parameters("@POU_ID_ImagenesDetalleAreas").Value)
 
-                Return MyResultado_Scalar
+                Return Str_ID_ImagenesDetalleAreas
             Catch ex As Exception
-                Cnx_Sucursales.Close()
+                Cnx_ImagenesDetalleAreas.Close()
                 str_mensaje = ex.Message
                 Return str_mensaje
             End Try

@@ -45,7 +45,7 @@ Public Class C_Tbl_ImagenesHome
         Dim str_mensajeValidacion As String
         Dim MyConnection As New SqlClient.SqlConnection()
         Dim MyCommand As New SqlCommand
-        Dim y_prm_parameter As New SqlParameter
+        Dim MyParameter As New SqlParameter
 
         'VALIDAMOS QUE LOS DATOS SEAN CORRECTOS
         str_mensajeValidacion = Validar_Datos_Insert_Tbl_ImagenesHome(pIH_URLImagen, pUsuario)
@@ -61,23 +61,23 @@ Public Class C_Tbl_ImagenesHome
 
                 ' Size 100 matches the 100-character limit in the insert validator, so a URL that
                 ' passes is never cut short by this parameter.
-                y_prm_parameter = New SqlParameter("@PIN_IH_URLImagen", SqlDbType.NVarChar, 100)
-                y_prm_parameter.Direction = ParameterDirection.Input
-                y_prm_parameter.Value = pIH_URLImagen
-                MyCommand.Parameters.Add(y_prm_parameter)
+                MyParameter = New SqlParameter("@PIN_IH_URLImagen", SqlDbType.NVarChar, 100)
+                MyParameter.Direction = ParameterDirection.Input
+                MyParameter.Value = pIH_URLImagen
+                MyCommand.Parameters.Add(MyParameter)
 
                 ' The validator caps the user name at 20 characters, tighter than this parameter's
                 ' size.
-                y_prm_parameter = New SqlParameter("@PIN_Usuario", SqlDbType.NVarChar, 100)
-                y_prm_parameter.Direction = ParameterDirection.Input
-                y_prm_parameter.Value = pUsuario
-                MyCommand.Parameters.Add(y_prm_parameter)
+                MyParameter = New SqlParameter("@PIN_Usuario", SqlDbType.NVarChar, 100)
+                MyParameter.Direction = ParameterDirection.Input
+                MyParameter.Value = pUsuario
+                MyCommand.Parameters.Add(MyParameter)
 
                 ' Filled by the procedure; the value is read back after execution as the new
                 ' record's ID.
-                y_prm_parameter = New SqlParameter("@POU_ID_ImagenesHome", SqlDbType.Decimal, 100)
-                y_prm_parameter.Direction = ParameterDirection.Output
-                MyCommand.Parameters.Add(y_prm_parameter)
+                MyParameter = New SqlParameter("@POU_ID_ImagenesHome", SqlDbType.Decimal, 100)
+                MyParameter.Direction = ParameterDirection.Output
+                MyCommand.Parameters.Add(MyParameter)
 
                 MyConnection.Open()
                 MyCommand.ExecuteNonQuery()
@@ -86,9 +86,9 @@ Public Class C_Tbl_ImagenesHome
                 ' Read only after ExecuteNonQuery has run, when the output value is set. If the
                 ' procedure leaves it NULL, Convert.ToString turns DBNull into an empty string,
                 ' and that empty string is returned.
-                Dim y_ID_ImagenesHome As String = Convert.ToString(MyCommand.Parameters("@POU_ID_ImagenesHome").Value)
+                Dim str_ID_ImagenesHome As String = Convert.ToString(MyCommand.Parameters("@POU_ID_ImagenesHome").Value)
 
-                Return y_ID_ImagenesHome
+                Return str_ID_ImagenesHome
             Catch ex As Exception
                 MyConnection.Close()
                 str_mensaje = ex.Message

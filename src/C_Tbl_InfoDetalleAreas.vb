@@ -26,7 +26,7 @@ Public Class C_Tbl_InfoDetalleAreas
         Dim DS_Resultado As New DataSet
         ' Validation runs before any SQL text is built, so rejected input never reaches the
         ' database.
-        Dim DS_Validar_Resultado As String = Validar_Datos_Get_Tbl_InfoDetalleAreas(pID_InfoDetalleAreas,
+        Dim str_ValidarResultado As String = Validar_Datos_Get_Tbl_InfoDetalleAreas(pID_InfoDetalleAreas,
                                                                                     pID_DetalleAreas,
                                                                                     pIDA_Origen,
                                                                                     pIDA_PatronaDe,
@@ -35,7 +35,7 @@ Public Class C_Tbl_InfoDetalleAreas
 
         ' An empty string is the only success signal from the validator. Any text blocks the call,
         ' including an exception message from the validator's own catch.
-        If DS_Validar_Resultado = "" Then
+        If str_ValidarResultado = "" Then
             Try
                 ' The values are positional, so their order must match the procedure's parameter
                 ' order. Moving one line here would silently swap values. Each value is wrapped in
@@ -60,7 +60,7 @@ Public Class C_Tbl_InfoDetalleAreas
         Else
             ' The accumulated validator text, joined with "<br>", becomes the error DataSet's
             ' message.
-            Return FG_Validaciones.CreaDataSetError("0", DS_Validar_Resultado)
+            Return FG_Validaciones.CreaDataSetError("0", str_ValidarResultado)
         End If
 
     End Function
@@ -272,12 +272,12 @@ Public Class C_Tbl_InfoDetalleAreas
         Dim param As New System.Data.SqlClient.SqlParameter
         ' Validation runs before any connection or command is opened, so a rejected call never
         ' touches the database.
-        Dim DS_Validar_Resultado As String = Validar_Datos_Insert_Tbl_InfoDetalleAreas(pID_DetalleAreas,
+        Dim str_ValidarResultado As String = Validar_Datos_Insert_Tbl_InfoDetalleAreas(pID_DetalleAreas,
                                                                                        pIDA_Origen,
                                                                                        pIDA_PatronaDe,
                                                                                        pID_FichaHistorica, pUsuario)
 
-        If DS_Validar_Resultado = "" Then
+        If str_ValidarResultado = "" Then
             Try
                 ' Unlike the other methods, str_NombreDataBase is used here directly as the
                 ' connection string rather than being passed to a helper.
@@ -343,7 +343,7 @@ Public Class C_Tbl_InfoDetalleAreas
 
         Else
             ' The validation messages also share the return value with the new identifier.
-            Return DS_Validar_Resultado
+            Return str_ValidarResultado
         End If
 
 
@@ -514,7 +514,7 @@ Public Class C_Tbl_InfoDetalleAreas
                                                       ByVal pUsuario As String,
                                                       ByVal pStatus As String, ByVal str_NombreDataBase As String) As DataSet
         Dim DS_Resultado As New DataSet
-        Dim DS_Validar_Resultado As String = Validar_Datos_Update_Tbl_InfoDetalleAreas(pID_InfoDetalleAreas,
+        Dim str_ValidarResultado As String = Validar_Datos_Update_Tbl_InfoDetalleAreas(pID_InfoDetalleAreas,
                                                                                        pID_DetalleAreas,
                                                                                        pIDA_Origen,
                                                                                        pIDA_PatronaDe,
@@ -523,7 +523,7 @@ Public Class C_Tbl_InfoDetalleAreas
                                                                                        pStatus)
 
         ' As in the other methods, only an empty validator result lets the statement run.
-        If DS_Validar_Resultado = "" Then
+        If str_ValidarResultado = "" Then
             Try
                 ' Seven positional values must follow the procedure's declared order, with
                 ' pUsuario between pID_FichaHistorica and pStatus. Quotes inside each value are
@@ -546,7 +546,7 @@ Public Class C_Tbl_InfoDetalleAreas
                 F_SET_UPDATE_Tbl_InfoDetalleAreas = FG_Validaciones.CreaDataSetError("0", str_mensaje)
             End Try
         Else
-            Return FG_Validaciones.CreaDataSetError("0", DS_Validar_Resultado)
+            Return FG_Validaciones.CreaDataSetError("0", str_ValidarResultado)
         End If
 
     End Function
@@ -736,9 +736,9 @@ Public Class C_Tbl_InfoDetalleAreas
     ''' </summary>
     Public Function F_SET_UPDATE_STS_Tbl_InfoDetalleAreas(pID_InfoDetalleAreas As String, ByVal pUsuario As String, ByVal pStatus As String, ByVal str_NombreDataBase As String) As DataSet
         Dim DS_Resultado As New DataSet
-        Dim DS_Validar_Resultado As String = Validar_Datos_Update_Sts_Tbl_InfoDetalleAreas(pID_InfoDetalleAreas, pUsuario, pStatus)
+        Dim str_ValidarResultado As String = Validar_Datos_Update_Sts_Tbl_InfoDetalleAreas(pID_InfoDetalleAreas, pUsuario, pStatus)
 
-        If DS_Validar_Resultado = "" Then
+        If str_ValidarResultado = "" Then
             Try
                 ' Three positional values, in the order identifier, user, status, must match the
                 ' procedure's parameters. Embedded quotes are doubled as in the other statements.
@@ -752,7 +752,7 @@ Public Class C_Tbl_InfoDetalleAreas
                 F_SET_UPDATE_STS_Tbl_InfoDetalleAreas = FG_Validaciones.CreaDataSetError("0", str_mensaje)
             End Try
         Else
-            Return FG_Validaciones.CreaDataSetError("0", DS_Validar_Resultado)
+            Return FG_Validaciones.CreaDataSetError("0", str_ValidarResultado)
         End If
 
     End Function
